@@ -54,6 +54,10 @@ Public Class CheckTests
         Return ""
     End Function
 
+    Private Function FolderContents() As String()
+        Return Directory.GetFiles(app).Select(Function(f) f & Convert.ToBase64String(File.ReadAllBytes(f))).ToArray()
+    End Function
+
     Private Function Beside(ByVal name As String) As String
         Return Path.Combine(app, name)
     End Function
@@ -87,10 +91,10 @@ Public Class CheckTests
 
     <Fact>
     Public Sub UnreachableServerStartsNothingAndLeavesTheFolder()
-        Dim before As String() = Directory.GetFiles(app).Select(Function(f) f & Convert.ToBase64String(File.ReadAllBytes(f))).ToArray()
+        Dim before As String() = FolderContents()
         RunCheck(Nothing)
         Assert.Equal("", PortscannerLog())
-        Assert.Equal(before, Directory.GetFiles(app).Select(Function(f) f & Convert.ToBase64String(File.ReadAllBytes(f))).ToArray())
+        Assert.Equal(before, FolderContents())
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose

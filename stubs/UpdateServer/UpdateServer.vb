@@ -21,9 +21,9 @@ Public Module UpdateServer
             Catch ex As Exception When Not listener.IsListening
                 Return
             End Try
-            Dim requested As String = context.Request.Url.AbsolutePath
-            Dim file As String = IO.Path.Combine(folder, IO.Path.GetFileName(requested))
-            If requested = "/download/" & IO.Path.GetFileName(requested) AndAlso IO.File.Exists(file) Then
+            Dim name As String = IO.Path.GetFileName(context.Request.Url.AbsolutePath)
+            Dim file As String = IO.Path.Combine(folder, name)
+            If context.Request.Url.AbsolutePath = "/download/" & name AndAlso IO.File.Exists(file) Then
                 Dim data As Byte() = IO.File.ReadAllBytes(file)
                 context.Response.ContentLength64 = data.Length
                 context.Response.OutputStream.Write(data, 0, data.Length)
