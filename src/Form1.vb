@@ -35,7 +35,7 @@ Public Class Form1
             Label4.Text = new_version.ToString
             If hwresponse Is Nothing = False Then hwresponse.Close()
 
-            new_version = new_version.Substring(0, Len(Trim(old_version.ToString)))
+            new_version = new_version.Trim()
 
             If old_version = new_version Then
                 MsgBox("No new version found!")

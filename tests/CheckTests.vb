@@ -65,15 +65,15 @@ Public Class CheckTests
     <Fact>
     Public Sub WithoutPortscannerCheckEndsAndFetchesNothing()
         File.Delete(Beside("Portscanner.exe"))
-        RunCheck("1.1.0.0")
+        RunCheck("1.0.0.10")
         Assert.False(File.Exists(Beside("Portscanner.exe")))
         Assert.Equal("", PortscannerLog())
     End Sub
 
     <Fact>
     Public Sub SameVersionStartsTheInstalledPortscanner()
-        RunCheck("1.0.0.0" & vbLf)
-        Assert.Equal("Portscanner 1.0.0.0 ran", PortscannerLog())
+        RunCheck("1.0.0.1" & vbLf)
+        Assert.Equal("Portscanner 1.0.0.1 ran", PortscannerLog())
         Assert.False(File.Exists(Beside("Portscanner.upd")))
         Assert.False(File.Exists(Beside("Portscanner.bak")))
     End Sub
@@ -82,8 +82,9 @@ Public Class CheckTests
     Public Sub NewVersionIsDownloadedBackedUpAndStarted()
         Dim installed As Byte() = File.ReadAllBytes(Beside("Portscanner.exe"))
         File.WriteAllText(Beside("Portscanner.bak"), "an older backup")
-        RunCheck("1.1.0.0")
-        Assert.Equal("Portscanner 1.1.0.0 ran", PortscannerLog())
+        ' 1.0.0.10 begins with the installed 1.0.0.1 and is still a new version.
+        RunCheck("1.0.0.10")
+        Assert.Equal("Portscanner 1.0.0.10 ran", PortscannerLog())
         Assert.Equal(File.ReadAllBytes(Path.Combine(served, "Portscanner.exe")), File.ReadAllBytes(Beside("Portscanner.exe")))
         Assert.Equal(installed, File.ReadAllBytes(Beside("Portscanner.bak")))
         Assert.False(File.Exists(Beside("Portscanner.upd")))
