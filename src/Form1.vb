@@ -4,9 +4,6 @@ Public Class Form1
     Dim new_version As String
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim windowsDir As String
-        windowsDir = System.Environment.SystemDirectory
-
         Dim tCurrent As String = IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Portscanner.exe"
 
         If System.IO.File.Exists(tCurrent) = True Then
@@ -32,7 +29,7 @@ Public Class Form1
             hwresponse = hwrequest2.GetResponse()
             mysr2 = New IO.StreamReader(hwresponse.GetResponseStream())
             new_version = mysr2.ReadToEnd()
-            Label4.Text = new_version.ToString
+            Label4.Text = new_version
             If hwresponse Is Nothing = False Then hwresponse.Close()
 
             new_version = new_version.Trim()
@@ -44,7 +41,6 @@ Public Class Form1
             Else
                 MsgBox("New version will be downloaded!")
 
-                Dim updconnect As New System.Net.WebClient()
                 My.Computer.Network.DownloadFile( _
                 "http://www.updates.example/download/Portscanner.exe", _
                 IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Portscanner.upd", "", "", True, 500, True)
